@@ -1,0 +1,51 @@
+Imports System.Net.Mail
+Public Class clsGBMail
+
+    Private Logged As Boolean
+
+    Public Function SendMail(ByVal F As Windows.Forms.Form, ByVal File1 As String, ByVal File2 As String, ByVal File3 As String) As Boolean
+
+        Dim mMessage As New MailMessage
+        Try
+
+            mMessage.From = New MailAddress("support@company.example")
+            mMessage.To.Add(New MailAddress("support-to@company.example"))
+            mMessage.Subject = "Support technique MagMax"
+            mMessage.Body = "Test de message via SMTP"
+
+
+            Dim SMTP As New SmtpClient
+            SMTP.Host = "SMTP.Noos.fr"
+
+            ' Send blocks until the server accepts the message; any failure jumps to the handler
+            ' below.
+            SMTP.Send(mMessage)
+            ' True only after Send returned without an exception.
+            SendMail = True
+
+        Catch ex As Exception
+            ' Errors are shown to the user and turned into a False result instead of propagating.
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Send Mail")
+            SendMail = False
+
+        End Try
+
+    End Function
+
+    Public Function SendMail_MAPI(ByVal F As Windows.Forms.Form, ByVal File1 As String, ByVal File2 As String, ByVal File3 As String) As Boolean
+
+        Try
+
+        Catch ex As Exception
+        End Try
+    End Function
+
+    Private Sub SendMail_File(ByVal F As Windows.Forms.Form, ByVal File1 As String, ByVal File2 As String, ByVal File3 As String)
+
+    End Sub
+
+    Private Sub SendMail_LogOff(ByVal F As Windows.Forms.Form)
+
+    End Sub
+
+End Class
