@@ -15,8 +15,8 @@ Public Class ClsUtils
     Public Function Clean_FileName(ByVal FileName As String) As String
         Dim Temp(), installation() As String
         Dim i, debut, clean, nb As Integer
-        Temp = Split(FileName, "\")
-        installation = Split(FileName, "\")
+        Temp = Split(FileName.Replace("\", IO.Path.DirectorySeparatorChar), IO.Path.DirectorySeparatorChar)
+        installation = Split(FileName.Replace("\", IO.Path.DirectorySeparatorChar), IO.Path.DirectorySeparatorChar)
         clean = 0
         For i = 0 To UBound(Temp)
             Debug.Print(Temp(i))
@@ -32,15 +32,15 @@ Public Class ClsUtils
         Next i
 
         ' VB sizes this array to clean + 1 elements, so the last one stays empty and Join ends the
-        ' path with a trailing backslash.
+        ' path with a trailing separator ("\" on Windows, "/" under Mono on Linux).
         Dim a(clean) As String
         For i = 0 To clean - 1
             a(i) = installation(i)
             Debug.Print(a(i))
         Next
 
-        Clean_FileName = Join(a, "\")
-        ' Removes that trailing backslash. Example: "C:\App\..\Data\f.txt" gives "C:\Data\f.txt".
+        Clean_FileName = Join(a, IO.Path.DirectorySeparatorChar)
+        ' Removes that trailing separator. Example: "C:\App\..\Data\f.txt" gives "C:\Data\f.txt".
         Clean_FileName = Left(Clean_FileName, Len(Clean_FileName) - 1)
     End Function
     Public Function Clear_DataSet(ByVal ObjDS As DataSet, ByVal Start As Integer) As Boolean

@@ -67,8 +67,8 @@ Public Class frmGraphes
             adapter.Fill(dsD)
             For i = 0 To dsD.Tables(0).Rows.Count - 1
                 ' Groups are accepted under either their short code or their full name.
-                GrNom = dsD.Tables(0).Rows(i).Item("Groupe")
-                Item = dsD.Tables(0).Rows(i).Item("Item")
+                GrNom = dsD.Tables(0).Rows(i).Item("Objet")
+                Item = dsD.Tables(0).Rows(i).Item("Code")
                 Désignation = dsD.Tables(0).Rows(i).Item("Designation")
                 Select Case GrNom
                     Case "E", "Entreprise"
@@ -836,6 +836,7 @@ cwr:
         Try
             chart1.FileManager.ImageFormat = dotnetCHARTING.WinForms.ImageFormat.Jpg
             Dim imgLocation As String = chart1.FileManager.SaveImage()
+            Clipboard.SetImage(bm)
             System.Windows.Forms.Application.DoEvents()
 
             PPT_AddSlide(chart1.Title)

@@ -402,8 +402,8 @@ Module modGame
             Read_Scenar_Table("Périodes", sPériode, "", objDS)
             Read_Scenar_Table("Clientèle_Segments", "", "Marche", objDS)
             Read_Scenar_Table("Clientèle_CSP_Chapitres", "", "CSP, Chapitre", objDS)
-            Read_Scenar_Table("Clientèle_Chapitre_Rayons", "", "Chapitre, Rayon", objDS)
-            Read_Scenar_Table("Clientèle_Marketing", sPériode, "Segment, Rayon", objDS)
+            Read_Scenar_Table("Clientèle_Chapitre_Rayons", "", "Chapitre, Produit", objDS)
+            Read_Scenar_Table("Clientèle_Marketing", sPériode, "Marche, Produit", objDS)
             Read_Scenar_Table("Conjoncture_Générale", sPériode, "", objDS)
             Read_Scenar_Table("Entreprises", "", "Entreprise", objDS)
             Read_Scenar_Table("Rayons", "", "Produit", objDS)
@@ -452,7 +452,7 @@ Module modGame
                 dr.Item("Nb Segments") = Game.Nb_Marchés
                 dr.Item("Nb Chapitres") = Game.Nb_Chapitres
                 dr.Item("Nb CSP") = Game.Nb_CSP
-                dr.Item("Période Active") = Game.CurrPer
+                dr.Item("Periode Active") = Game.CurrPer
                 ' Date Maj changes on every call, so HasChanges is always true once the row is
                 ' read, and the Update always runs.
                 dr.Item("Date Maj") = Now()
@@ -964,7 +964,7 @@ Module modGame
         objDA.Fill(ds)
         dt = ds.Tables(0)
         For I_D = 0 To dt.Rows.Count - 1
-            Groupe = dt.Rows(I_D).Item("Groupe")
+            Groupe = dt.Rows(I_D).Item("Objet")
             Select Case Groupe
                 Case "Chapitre"
                     ItemBase = 1
@@ -993,7 +993,7 @@ Module modGame
 
             ' An unknown Groupe leaves ItemMax at 0, so the row is ignored.
             If ItemMax > 0 Then
-                Code = dt.Rows(I_D).Item("Item")
+                Code = dt.Rows(I_D).Item("Code")
                 ' Code 3 gives the prefix "03-". Chapters and CSP are stored without it, and
                 ' Désignation_Produit keeps the bare name.
                 Préfixe = Format(Code, "00") & "-"
@@ -1164,7 +1164,7 @@ Module modGame
 
         Display_Status(TableName)
         sSql = "SELECT * FROM [" & TableName & "] " & Game.Filtre
-        sSql = sSql & " AND Objet='Periode'"
+        sSql = sSql & " WHERE Objet='Periode'"
         objDA = New OleDb.OleDbDataAdapter(sSql, ObjConn)
         ObjCB = New OleDb.OleDbCommandBuilder(objDA)
         ObjCB.QuotePrefix = "["
@@ -1268,7 +1268,7 @@ Module modGame
             TableName = "Clientèle_Marketing"
             Display_Status(TableName)
             sSql = "SELECT  Periode, Marche, Produit FROM [" & TableName & "] " & Game.Filtre & _
-                    " ORDER BY Periode, Rayon, Segment "
+                    " ORDER BY Periode, Produit, Marche "
             objDA = New OleDb.OleDbDataAdapter(sSql, ObjConn)
             objCB = New OleDb.OleDbCommandBuilder(objDA)
             objCB.QuotePrefix = "["
@@ -1355,7 +1355,7 @@ Module modGame
         Display_Status(TableName)
         Try
             sSql = "SELECT * FROM [" & TableName & "] " & Game.Filtre & _
-                    " ORDER BY Rayon, Chapitre  "
+                    " ORDER BY Produit, Chapitre  "
             objDA = New OleDb.OleDbDataAdapter(sSql, ObjConn)
             objCB = New OleDb.OleDbCommandBuilder(objDA)
             objCB.QuotePrefix = "["
@@ -1571,7 +1571,7 @@ Module modGame
             FoundFiltre(I_D) = False
         Next I_D
         FoundDesign = False
-        sSql = "SELECT Objet, Code, Désignation FROM [" & TN & "] "
+        sSql = "SELECT Objet, Code, Designation FROM [" & TN & "] "
         objDA = New OleDb.OleDbDataAdapter(sSql, ObjConn)
         ObjCB = New OleDb.OleDbCommandBuilder(objDA)
         ObjCB.QuotePrefix = "["
@@ -1780,7 +1780,7 @@ Module modGame
             FoundEntreprise(I_D) = False
         Next I_D
         FoundDesign = False
-        sSql = "SELECT Objet, Code, Désignation FROM [" & TN & "]  WHERE Objet = 'Entreprise'"
+        sSql = "SELECT Objet, Code, Designation FROM [" & TN & "]  WHERE Objet = 'Entreprise'"
         objDA = New OleDb.OleDbDataAdapter(sSql, ObjConn)
         ObjCB = New OleDb.OleDbCommandBuilder(objDA)
         ObjCB.QuotePrefix = "["
@@ -1864,7 +1864,7 @@ Module modGame
             FoundPériode(I_P) = False
         Next I_P
         FoundDesign = False
-        sSql = "SELECT Objet, Code, Désignation FROM [" & TN & "]  WHERE Objet = 'Periode'"
+        sSql = "SELECT Objet, Code, Designation FROM [" & TN & "]  WHERE Objet = 'Periode'"
         objDA = New OleDb.OleDbDataAdapter(sSql, ObjConn)
         ObjCB = New OleDb.OleDbCommandBuilder(objDA)
         ObjCB.QuotePrefix = "["
@@ -1939,7 +1939,7 @@ Module modGame
         ' not undone if the copy fails later.
         Game_Raz_Table(DestinationBase, DestinationGame, A0, 0)
         'Ouvrir une connection unique pour la copie
-        ObjConn1 = New OleDb.OleDbConnection(clsDB.DB_ConnectionString(DestinationBase))
+        ObjConn1 = New OleDb.OleDbConnection(clsDB.DB_ConnectionString(SourceBase))
         ObjConn1.Open()
 
         'Ouvrir une transaction
@@ -2282,7 +2282,7 @@ Module modGame
             Game_Init_Table_Entreprises("Résultats_BL", 0, T1, T2)
             Game_Init_Table_Entreprises("Résultats_Rayons", 0, T1, T2, "Produit")
             Game_Init_Table_Entreprises("Résultats_CRR", 0, T1, T2, "Produit")
-            Game_Init_Table_Entreprises("Résultats_Marketing", 0, T1, T2, "Rayon, Segment")
+            Game_Init_Table_Entreprises("Résultats_Marketing", 0, T1, T2, "Produit, Marche")
         End If
         Display_Status("")
 
@@ -2324,7 +2324,7 @@ Module modGame
             If TableName = "Entreprises" Then
                 sSql = "SELECT * FROM [" & TableName & "] " & Game.Filtre & "ORDER By " & Liste
             Else
-                sSql = "SELECT Désignation, " & Liste & _
+                sSql = "SELECT Jeu, Designation, " & Liste & _
                     " FROM [" & TableName & "] " & Game.Filtre & "ORDER By " & Liste
             End If
             objDA = New OleDb.OleDbDataAdapter(sSql, Game.strConn)
@@ -2608,15 +2608,15 @@ Module modGame
 
         Dim connstring As String
         connstring = clsDB.DB_ConnectionString(Game.BaseName)
-        Ent = "Periode, Entreprise"
+        Ent = "Jeu, Periode, Entreprise"
         If strRub <> "" Then Ent = Ent & " , " & strRub
 
         Dim Liste As String
         Liste = "SELECT " & Ent & " FROM [" & TableName & "] "
         If T1 = T2 Then
-            Liste = Liste & " AND Periode = " & Format(T1, "")
+            Liste = Liste & " WHERE Periode = " & Format(T1, "")
         Else
-            Liste = Liste & " AND Periode >= " & Format(T1, "")
+            Liste = Liste & " WHERE Periode >= " & Format(T1, "")
             If T2 <> Game.Nb_Périodes Then Liste = Liste & " AND Periode <= " & Format(T2, "")
         End If
         If Entreprise <> 0 Then
