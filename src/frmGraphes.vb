@@ -836,7 +836,9 @@ cwr:
         Try
             chart1.FileManager.ImageFormat = dotnetCHARTING.WinForms.ImageFormat.Jpg
             Dim imgLocation As String = chart1.FileManager.SaveImage()
-            Clipboard.SetImage(bm)
+            ' The chart goes to the clipboard for PPT_AddSlide to paste, under its type's name,
+            ' which Mono's clipboard carries as well.
+            Clipboard.SetData(GetType(Bitmap).FullName, bm)
             System.Windows.Forms.Application.DoEvents()
 
             PPT_AddSlide(chart1.Title)

@@ -107,7 +107,8 @@ Namespace PowerPoint
 
         ''' <summary>Adds the clipboard's picture as a new shape at its own size (96 pixels to 72 points).</summary>
         Public Function Paste() As Shape
-            Dim img As Image = Clipboard.GetImage()
+            Dim img As Image = TryCast(Clipboard.GetData(GetType(Bitmap).FullName), Image)
+            If img Is Nothing Then img = Clipboard.GetImage()
             If img Is Nothing Then Throw New COMException("Shapes.Paste : Invalid request.  Clipboard is empty or contains data which may not be pasted here.")
             Dim s As New Shape With {.Picture = img, .Width = img.Width * 0.75F, .Height = img.Height * 0.75F}
             Items.Add(s)
