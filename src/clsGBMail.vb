@@ -14,8 +14,8 @@ Public Class clsGBMail
             mMessage.Body = "Test de message via SMTP"
 
 
+            ' The server is a setting: system.net/mailSettings/smtp/network in the program's .config.
             Dim SMTP As New SmtpClient
-            SMTP.Host = "SMTP.Noos.fr"
 
             ' Send blocks until the server accepts the message; any failure jumps to the handler
             ' below.
