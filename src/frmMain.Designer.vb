@@ -112,7 +112,9 @@ Partial Class frmMain
         'StatusStrip1
         '
         Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusLabel})
+        Me.StatusStrip1.AutoSize = False
         Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(1024, 24)
         Me.StatusStrip1.TabIndex = 1
         Me.StatusLabel.Name = "StatusLabel"
         Me.StatusLabel.Spring = True
@@ -132,6 +134,7 @@ Partial Class frmMain
         Me.IsMdiContainer = True
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "frmMain"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.Text = "SM80"
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()
