@@ -33,7 +33,7 @@ Namespace OleDb
                 Dim cn As SqliteConnection = Nothing
                 If Not Connections.TryGetValue(File, cn) Then
                     If Not IO.File.Exists(File) Then Throw New IO.FileNotFoundException("Could not find file '" & File & "'.", File)
-                    cn = New SqliteConnection("Data Source=" & File & ";FailIfMissing=True")
+                    cn = New SqliteConnection("Data Source=" & File)
                     cn.Open()
                     Connections(File) = cn
                     Users(File) = 0

@@ -55,8 +55,25 @@ Namespace PowerPoint
         Public Property SlideHeight As Single = 540
     End Class
 
+    ''' <summary>A PowerPoint collection: its items are numbered from 1.</summary>
+    Public MustInherit Class Collection(Of T)
+        Protected ReadOnly Items As New List(Of T)
+
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As T
+            Get
+                Return Items(Index - 1)
+            End Get
+        End Property
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Items.Count
+            End Get
+        End Property
+    End Class
+
     Public Class Slides
-        Private ReadOnly Items As New List(Of Slide)
+        Inherits Collection(Of Slide)
 
         ''' <summary>Inserts a slide at Index (1-based); layout 12 is blank, 11 has a title, others a title and a body.</summary>
         Public Function Add(ByVal Index As Integer, ByVal Layout As Integer) As Slide
@@ -68,18 +85,6 @@ Namespace PowerPoint
             Items.Insert(Index - 1, s)
             Return s
         End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Integer) As Slide
-            Get
-                Return Items(Index - 1)
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
     End Class
 
     Public Class Slide
@@ -87,19 +92,7 @@ Namespace PowerPoint
     End Class
 
     Public Class Shapes
-        Private ReadOnly Items As New List(Of Shape)
-
-        Default Public ReadOnly Property Item(ByVal Index As Integer) As Shape
-            Get
-                Return Items(Index - 1)
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
+        Inherits Collection(Of Shape)
 
         Friend Sub AddPlaceholder()
             Items.Add(New Shape With {.Width = 648, .Height = 90, .Left = 36, .Top = 20 + 110 * Items.Count})
