@@ -93,6 +93,7 @@ Public Class frmMain
     ''' <summary>Brings the names and the parameter tables in line with the counts, then reloads the names.</summary>
     Public Sub Game_Init_All_Params()
         Game_Init_Désignations()
+        Game_Load_Désignations()
         Game_Init_Params()
         Game_Set_Désignations()
         Game_Set_ParGen()

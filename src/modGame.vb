@@ -1706,10 +1706,9 @@ Module modGame
                     dr("Code") = I_D
                     dr("Designation") = dr("Objet") & " " & Format(I_D, "00")
                     ds.Tables(0).Rows.Add(dr)
-                    ' Nom_Entreprise is updated at once, with the "NN-" prefix that
-                    ' Game_Load_Désignations gives, so company lists show the default name
+                    ' Nom_Entreprise is updated at once so company lists show the default name
                     ' without a reload.
-                    Nom_Entreprise(I_D) = Format(I_D, "00") & "-" & dr.Item("Designation")
+                    Nom_Entreprise(I_D) = dr.Item("Designation")
                     FoundDesign = True
                 Catch ex As Exception
                     ItemMax = 0

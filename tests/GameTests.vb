@@ -92,6 +92,8 @@ Public Class GameTests
         Assert.Equal(4, Count("Rayons"))
         Assert.Equal(3, Count("Clientèle_Segments"))
         Assert.Equal(9, Count("Périodes"))
+        Assert.Equal({"Produit 04", "03-Marche 03", "Periode 09"},
+                     {"Rayons WHERE Produit = 4", "Clientèle_Segments WHERE Marche = 3", "Périodes WHERE Periode = 9"}.Select(Function(t) CStr(Samples.Scalar(s.GameBase, "SELECT Designation FROM " & t))))
         Assert.Equal(9, Count("Conjoncture_Générale"))
         Assert.Equal(9 * 4, Count("Rayons_Périodes"))
         Assert.Equal(9 * 4 * 3, Count("Clientèle_Marketing"))
