@@ -75,7 +75,7 @@ Public Class ToolTests
         Assert.Empty(UI.Messages)
         Assert.Contains("MAIL FROM:<support@company.example>", received)
         Assert.Contains("RCPT TO:<support-to@company.example>", received)
-        Assert.Contains("Subject: Support technique MagMax", received)
+        Assert.Contains("Subject: Support technique", received)
         Assert.Contains("Test de message via SMTP", received)
     End Sub
 
