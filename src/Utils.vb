@@ -21,8 +21,8 @@ Public Class ClsUtils
         For i = 0 To UBound(Temp)
             Debug.Print(Temp(i))
             ' A ".." steps the write position back one, so the next segment overwrites the folder
-            ' it cancels.
-            If Temp(i) = ".." Then
+            ' it cancels. One with no folder before it to cancel is kept.
+            If Temp(i) = ".." AndAlso clean > 0 AndAlso installation(clean - 1) <> ".." Then
                 clean = clean - 1
             Else
                 installation(clean) = Temp(i)
@@ -125,8 +125,8 @@ Public Class ClsUtils
         MsgBox(Message_demo, MsgBoxStyle.Information, Appli_Name())
         Return True
     End Function
-    Public Function NoNullstr(ByVal A As String) As String
-        If IsDBNull(A) Then
+    Public Function NoNullstr(ByVal A As Object) As String
+        If IsDBNull(A) OrElse A Is Nothing Then
             NoNullstr = ""
         Else
             NoNullstr = A

@@ -12,14 +12,18 @@ Public Class clsGBMail
             mMessage.To.Add(New MailAddress("support-to@company.example"))
             mMessage.Subject = "Support technique MagMax"
             mMessage.Body = "Test de message via SMTP"
-
+            ' Each file named by the caller goes with the message; an empty name adds nothing.
+            For Each FileName As String In New String() {File1, File2, File3}
+                If FileName <> "" Then mMessage.Attachments.Add(New Attachment(FileName))
+            Next
 
             ' The server is a setting: system.net/mailSettings/smtp/network in the program's .config.
-            Dim SMTP As New SmtpClient
+            Using SMTP As New SmtpClient
 
-            ' Send blocks until the server accepts the message; any failure jumps to the handler
-            ' below.
-            SMTP.Send(mMessage)
+                ' Send blocks until the server accepts the message; any failure jumps to the handler
+                ' below.
+                SMTP.Send(mMessage)
+            End Using
             ' True only after Send returned without an exception.
             SendMail = True
 
@@ -28,6 +32,9 @@ Public Class clsGBMail
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Send Mail")
             SendMail = False
 
+        Finally
+            ' Releases the attachments' files as well.
+            mMessage.Dispose()
         End Try
 
     End Function

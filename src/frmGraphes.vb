@@ -100,7 +100,10 @@ Public Class frmGraphes
         cmbPériode.Enabled = True
         Période = Game.CurrPer
 
+        ' Disabled, so no chart is built before a document is chosen.
+        Me.cmbType.Enabled = False
         Me.cmbType.SelectedIndex = 0
+        Me.cmbType.Enabled = True
 
         Me.LabProduit.Visible = False
         Me.cmbProduit.Visible = False
@@ -649,8 +652,9 @@ Public Class frmGraphes
         If Me.cmbDocument.Enabled = False Then
             Exit Sub
         End If
-        ' Redraws only; the series are rebuilt by the next CreateChart.
-        Me.Chart1.RefreshChart()
+        ' The series are rebuilt, since the bubble type reads other columns and the period mode
+        ' may change.
+        Call CreateChart()
     End Sub
     Private Sub cmbDocument_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDocument.SelectedIndexChanged
         Dim sSQL As String
@@ -761,6 +765,7 @@ Public Class frmGraphes
             ' set the T list
             Me.CmbT.Enabled = False
             dsT.Clear()
+            sSQL = Where & " AND GraphT=True"
             If clsCommon.Read_CommonTable(TableName2, sSQL, "Document, Tableau, Ligne", dsT) Then
                 Me.CmbT.DataSource = dsT.Tables(TableName2)
                 Me.CmbT.DisplayMember = "Libellé"
@@ -862,7 +867,8 @@ cwr:
         If Me.cmbDocument.Enabled = False Then
             Exit Sub
         End If
-        Me.Chart1.RefreshChart()
+        ' The data is read again for the new period.
+        Call CreateChart()
    End Sub
 
     Private Sub Label1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabMarché.Click

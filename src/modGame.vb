@@ -82,6 +82,7 @@ Module modGame
             ' Game.ID is passed as it stands. It is not read from Base_Config here.
             Game_Open_Game(Game.ID)
             Game_Save_GameID()
+            Return True
         End If
     End Function
 
@@ -146,6 +147,7 @@ Module modGame
         ObjConn.Open()
         'parcourir les tables
         ObjTable = ObjConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+        ObjConn.Close()
         ' One slot per schema row, in the same order. Names that do not qualify are blanked so the
         ' second pass can pack the rest.
         Dim A0List(ObjTable.Rows.Count - 1) As String
@@ -257,7 +259,7 @@ Module modGame
 
         Try
             sSql = "SELECT Entreprise, Période, Performance_Période FROM [" & TableName & "] " & Game.Filtre
-            sSql = sSql & " AND " & sPériode
+            sSql = sSql & " WHERE " & sPériode
             'lire la table avec les paramètres du jeu
             dA = New OleDb.OleDbDataAdapter(sSql, Game.ObjConn)
             dA.SelectCommand.Transaction = Trans
@@ -284,7 +286,7 @@ Module modGame
         Dim CB As OleDb.OleDbCommandBuilder
         Try
             SQL = "SELECT * FROM [" & TableName & "] " & Game.Filtre
-            If Filtre <> "" Then SQL = SQL & " AND " & Filtre
+            If Filtre <> "" Then SQL = SQL & " WHERE " & Filtre
             If Ordre <> "" Then SQL = SQL & " ORDER BY " & Ordre
             objDA = New OleDb.OleDbDataAdapter(SQL, Game.strConn)
             ' The update command is generated before the fill. If it cannot be, the catch runs and
@@ -786,7 +788,7 @@ Module modGame
                     ' With Groupe 0 or less the list stays empty.
                     If val_Groupe > 0 Then
                         rows = dsCommon.Tables("Documents_Lignes").Select("Document = " & val_Groupe.ToString)
-                        For I = 0 To UBound(rows) - 1
+                        For I = 0 To UBound(rows)
                             Cmb.Items.Add(Format(rows(I).Item("Ligne"), "00") + " " + rows(I).Item("Libellé"))
                         Next
                         Cmb.SelectedIndex = 0
@@ -878,7 +880,7 @@ Module modGame
                 val_Groupe = Groupe
                 If val_Groupe > 0 Then
                     rows = dsCommon.Tables("Documents_Lignes").Select("Document = " & val_Groupe.ToString)
-                    For I = 0 To UBound(rows) - 1
+                    For I = 0 To UBound(rows)
                         Liste.Items.Add(Format(rows(I).Item("Ligne"), "00") + " " + rows(I).Item("Libellé"))
                     Next
                     Liste.SelectedIndex = -1
@@ -1462,7 +1464,7 @@ Module modGame
 
             'boucle pour les chapitres > MaxChapitres pour tous les produits
             For I_Chp = MaxChapitres + 1 To Game.Nb_Chapitres
-                For I_Pdt = 1 To Game.Nb_Produits
+                For I_Pdt = 1 To Game.Nb_CSP
                     objDR = objDS.Tables(0).NewRow
                     objDR.Item("CSP") = I_Pdt
                     objDR.Item("Chapitre") = I_Chp
@@ -1603,7 +1605,7 @@ Module modGame
             Else
                 Select Case I_T
                     Case 1
-                        Nom_Chapitre(OrigCode) = True
+                        Nom_Chapitre(OrigCode) = dt.Rows(I_D).Item("Designation")
                         FoundChap(OrigCode) = True
                     Case 2
                         FoundCSP(OrigCode) = True
@@ -1950,7 +1952,8 @@ Module modGame
         Trans2 = ObjConn2.BeginTransaction
 
         'Copier les paramètres généraux du jeu
-        C = Game_Copy_Table(SourceBase, SourceGame, Game.BaseName, DestinationGame, A0)
+        C = Game_Copy_Table(SourceBase, SourceGame, DestinationBase, DestinationGame, A0)
+        If Not C Then A = A + 1
 
         'Copier les autres tables du Player
         Try
@@ -1959,7 +1962,7 @@ Module modGame
             For I_T = 0 To UBound(GameTableList)
                 A0 = GameTableList(I_T)
                 If A0 <> "" And A0 <> "Paramètres_Jeux" Then
-                    C = Game_Copy_Table(SourceBase, SourceGame, Game.BaseName, DestinationGame, A0)
+                    C = Game_Copy_Table(SourceBase, SourceGame, DestinationBase, DestinationGame, A0)
                     If Not C Then A = A + 1
                 End If
             Next I_T
@@ -2166,6 +2169,7 @@ Module modGame
         objConn.Open()
         'parcourir les tables
         objTable = objConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+        objConn.Close()
 
         Dim A0List(objTable.Rows.Count - 1) As String
         B = 0

@@ -15,9 +15,9 @@ Module modPPT
         ok = False
         If PPT_Open() Then
             ' The new slide goes after the last one, so idx is the new slide count (an empty
-            ' presentation gives 1). ppSlide only holds indices up to 50, so idx must stay at or
-            ' below 50.
+            ' presentation gives 1). ppSlide grows when idx passes its last index.
             idx = ppPres.Slides.Count + 1
+            If idx > UBound(ppSlide) Then ReDim Preserve ppSlide(idx)
             ' The layout passed here must supply at least two shapes, because Shapes(1) and
             ' Shapes(2) are used below.
             ppSlide(idx) = ppPres.Slides.Add(idx, 2)
@@ -96,13 +96,13 @@ Module modPPT
                 ppApp.Presentations.Count
             If Err.Number Then
                 PPT_Close()
-                PPT_Open()
+                ok = PPT_Open()
             Else
                 On Error Resume Next
                 iNbPres = ppPres.Slides.Count
                 If Err.Number Then
                     PPT_Close()
-                    PPT_Open()
+                    ok = PPT_Open()
                 Else
                     ok = True
                 End If
@@ -137,6 +137,7 @@ Module modPPT
 
         s.Run()
         s = Nothing
+        Return True
     End Function
     Public Function PPT_Unload() As Boolean
         Dim rep As Integer

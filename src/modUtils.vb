@@ -107,8 +107,8 @@ Module modUtils
 
         Return True
     End Function
-    Public Function NoNullstr(ByVal A As String) As String
-        If IsDBNull(A) Then
+    Public Function NoNullstr(ByVal A As Object) As String
+        If IsDBNull(A) OrElse A Is Nothing Then
             Return ""
         End If
         Return A
@@ -148,7 +148,8 @@ Module modUtils
         Dim n As Integer
 
         n = Application.OpenForms.Count
-        For i = 1 To n
+        ' Backwards, since each Close takes the form out of OpenForms and shifts the later ones.
+        For i = n - 1 To 0 Step -1
             Try
                 Fmt_name = Application.OpenForms(i).Name
                 ' The main form is kept open. The empty Catch ignores an error on one form so the

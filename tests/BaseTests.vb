@@ -17,6 +17,10 @@ Public Class BaseTests
         Dim saved As New DataSet
         saved.ReadXml(s.OptionsFile)
         Assert.Equal(s.GameBase, saved.Tables(0).Rows(0)("LastBase"))
+        ' A game without a title opens with an empty one.
+        Samples.Execute(s.GameBase, "UPDATE Header_Jeu SET Titre = NULL")
+        s.OpenGame()
+        Assert.Equal("", Game_Title())
     End Sub
 
     <Fact>

@@ -60,6 +60,23 @@ Public Class GameTests
     End Sub
 
     <Fact>
+    Public Sub Copying_into_another_base_writes_there_and_leaves_the_open_base_alone()
+        Dim source As String = s.CopyOfGame("Source.mdb")
+        Dim destination As String = s.CopyOfGame("Destination.mdb")
+        Samples.Execute(source, "UPDATE Synthèse_Entreprises SET Trésorerie = 7 * Entreprise")
+        s.OpenGame()
+        UI.Answer()
+        UI.Run(Sub()
+                   Assert.True(Game_TableList(source, GameTableList))
+                   Assert.True(Game_Copy(source, 1, destination, 1))
+               End Sub)
+        Assert.Empty(UI.Messages)
+        Assert.Equal(16, CInt(Samples.Scalar(destination, "SELECT COUNT(*) FROM Synthèse_Entreprises WHERE Trésorerie = 7 * Entreprise")))
+        Assert.Equal(16, Count("Synthèse_Entreprises"))
+        Assert.Equal(0, Count("Synthèse_Entreprises", "Trésorerie = 7 * Entreprise"))
+    End Sub
+
+    <Fact>
     Public Sub Deleting_the_game_after_confirmation_empties_every_game_table()
         s.OpenGame()
         UI.Answer(DialogResult.No)

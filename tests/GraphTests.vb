@@ -48,6 +48,7 @@ Public Class GraphTests
         Dim g As frmGraphes = OpenGraphs()
         UI.Run(Sub()
                    g.cmbPériode.SelectedIndex = 1
+                   Assert.Equal(Column("SELECT Chiffre_Affaires FROM Synthèse_Entreprises WHERE Entreprise=1 AND Période<=2 ORDER BY Période"), Values(g.Chart1.SeriesCollection(0)))
                    g.cmbType.SelectedIndex = g.cmbType.FindStringExact("Line")
                    g.CreateChart()
                    Assert.Equal(Column("SELECT Chiffre_Affaires FROM Synthèse_Entreprises WHERE Entreprise=1 AND Période<=2 ORDER BY Période"), Values(g.Chart1.SeriesCollection(0)))
@@ -92,7 +93,12 @@ Public Class GraphTests
         Dim g As frmGraphes = OpenGraphs()
         UI.Run(Sub()
                    g.cmbType.SelectedIndex = g.cmbType.FindStringExact("Bubble")
-                   g.CmbT.SelectedIndex = 2
+                   ' Choosing the type rebuilds the series: one bubble, sized by the first size line.
+                   Assert.Equal(Column("SELECT Chiffre_Affaires FROM Synthèse_Entreprises WHERE Entreprise=1 AND Période=4"),
+                                g.Chart1.SeriesCollection(0).Elements.Select(Function(e) e.BubbleSize))
+                   ' The size list holds the lines flagged for it, not those of Z.
+                   Assert.Equal({"Chiffre d'affaires", "Trésorerie"}, g.CmbT.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("Libellé"))))
+                   g.CmbT.SelectedIndex = 1
                    Assert.True(g.CmbZ.Visible)
                    Assert.False(g.CmbX.Visible)
                    Assert.Equal("Chiffre d'affaires/Chiffre d'affaires (Trésorerie)", g.Chart1.Title)
@@ -116,6 +122,20 @@ Public Class GraphTests
                    Assert.Equal("1-01 Urbain", g.Set_Label("Marche", 1))
                    Assert.Equal("2006/T3", g.Set_Label("Période", 3))
                    Assert.Equal("Prix 3", g.Set_Label("Prix", 3))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_line_lists_of_a_document_hold_every_line_of_it()
+        s.OpenGame()
+        UI.Run(Sub()
+                   Dim lines As New ComboBox
+                   Dim box As New ListBox
+                   Set_List("Rubrique", lines, 7)
+                   Set_ListBox("Rubrique", 0, box, 7)
+                   Assert.Equal("70 Effectif (à recalculer)", lines.Items(lines.Items.Count - 1))
+                   Assert.Equal(7, lines.Items.Count)
+                   Assert.Equal(7, box.Items.Count)
                End Sub)
     End Sub
 

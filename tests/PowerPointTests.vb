@@ -41,6 +41,24 @@ Public Class PowerPointTests
             Assert.Equal(13.0F, picture.Top)
         Next
         Assert.True(IO.Directory.GetFiles(g.Chart1.TempDirectory, "chart*.jpg").Length >= 2)
+        ' Past 50 slides, the presentation goes on growing.
+        UI.Run(Sub()
+                   For i As Integer = 3 To 51
+                       Assert.True(PPT_AddSlide("Diapo " & i))
+                   Next
+               End Sub)
+        Assert.Equal("Diapo 51", pres.Slides(51).Shapes(1).TextFrame.TextRange.Text)
+    End Sub
+
+    <Fact>
+    Public Sub A_PowerPoint_closed_by_the_user_is_started_again_for_the_next_slide()
+        ChartWithSlides()
+        ' What is left of a PowerPoint that the user has closed answers no call.
+        Type.GetType("SM80.modPPT, SM80").GetField("ppApp", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, New Object)
+        UI.Run(Sub() Assert.True(PPT_AddSlide("Nouvelle")))
+        Dim pres As PowerPoint.Presentation = CType(Field("ppPres"), PowerPoint.Presentation)
+        Assert.Equal(1, pres.Slides.Count)
+        Assert.Equal("Nouvelle", pres.Slides(1).Shapes(1).TextFrame.TextRange.Text)
     End Sub
 
     <Fact>

@@ -68,8 +68,10 @@ Public Class ToolTests
         Dim received As String = Nothing
         Dim server As New Thread(Sub() received = Receive(listener))
         server.Start()
+        Dim file As String = IO.Path.Combine(s.Folder, "journal.txt")
+        IO.File.WriteAllText(file, "Contenu du journal")
         UI.Answer()
-        UI.Run(Sub() Assert.True(New clsGBMail().SendMail(SM80.My.MyProject.Forms.frmMain, "", "", "")))
+        UI.Run(Sub() Assert.True(New clsGBMail().SendMail(SM80.My.MyProject.Forms.frmMain, file, "", "")))
         server.Join(10000)
         listener.Stop()
         Assert.Empty(UI.Messages)
@@ -77,6 +79,9 @@ Public Class ToolTests
         Assert.Contains("RCPT TO:<support-to@company.example>", received)
         Assert.Contains("Subject: Support technique", received)
         Assert.Contains("Test de message via SMTP", received)
+        Assert.Contains("name=journal.txt", received)
+        Assert.Contains(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("Contenu du journal")), received)
+        IO.File.Delete(file)
     End Sub
 
     <Fact>

@@ -13,6 +13,12 @@ Public Class WindowTests
                    Assert.Single(Application.OpenForms.OfType(Of frmGraphes)())
                    main.mnuFermerTout.PerformClick()
                    Assert.Equal({"frmMain"}, Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name))
+                   ' The module's own Close_All_Windows closes every one of several windows too.
+                   main.mnuGraphes.PerformClick()
+                   Dim other As New Form With {.Name = "Autre"}
+                   other.Show()
+                   modUtils.Close_All_Windows()
+                   Assert.Equal({"frmMain"}, Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name))
                End Sub)
     End Sub
 

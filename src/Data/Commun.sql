@@ -12,7 +12,7 @@ CREATE TABLE Documents_Lignes (
   ID INTEGER PRIMARY KEY, Document INTEGER, Tableau INTEGER, Ligne INTEGER, Col INTEGER,
   Rubrique TEXT, Style INTEGER, Libellé TEXT, Libellé1 TEXT, Libellé2 TEXT,
   Type INTEGER, Format TEXT, CodeAlignement INTEGER,
-  GraphX BOOLEAN, GraphY BOOLEAN, GraphZ BOOLEAN, GraphS BOOLEAN, Erreur INTEGER);
+  GraphX BOOLEAN, GraphY BOOLEAN, GraphZ BOOLEAN, GraphT BOOLEAN, GraphS BOOLEAN, Erreur INTEGER);
 
 CREATE TABLE Lexique (
   ID INTEGER PRIMARY KEY, Code TEXT, Designation TEXT, Designation1 TEXT, Designation2 TEXT);
@@ -27,21 +27,21 @@ INSERT INTO Documents VALUES
  (9, 1, 'Résultats des rayons', 'Lignes générées', 'Résultats des rayons', 'Lignes générées', NULL, NULL,
   'Résultats_Rayons', 0, '', 0, 0, 1, 0);
 
-INSERT INTO Documents_Lignes (Document, Tableau, Ligne, Col, Rubrique, Style, Libellé, Libellé1, Libellé2, Type, Format, CodeAlignement, GraphX, GraphY, GraphZ, GraphS, Erreur) VALUES
- (1, 1, 10, 0, 'Titre', 0, 'Titre', 'Titre', NULL, 1, '', 2, 0, 0, 0, 0, 0),
- (1, 1, 20, 0, 'Nb Entreprises', 0, 'Nombre d''entreprises', 'Nombre d''entreprises', NULL, 3, '# ### ###', 1, 0, 0, 0, 0, 0),
- (7, 1, 10, 0, 'Période', 0, 'Période', 'Période', NULL, 4, '# ### ###', 1, 1, 0, 0, 0, 0),
- (7, 1, 20, 0, 'Entreprise', 0, 'Entreprise', 'Entreprise', NULL, 4, '# ### ###', 1, 1, 0, 0, 1, 0),
- (7, 1, 30, 0, 'Chiffre_Affaires', 0, 'Chiffre d''affaires', 'Chiffre d''affaires', NULL, 5, '# ### ###', 1, 0, 1, 1, 0, 0),
- (7, 1, 40, 0, 'Résultat_Net', 0, 'Résultat net', 'Résultat net', NULL, 5, '# ### ###', 1, 0, 1, 1, 0, 0),
- (7, 1, 50, 0, 'Trésorerie', 0, 'Trésorerie', 'Trésorerie', NULL, 5, '# ### ###', 1, 0, 1, 1, 0, 0),
- (7, 1, 60, 0, 'X', 0, 'Séparateur', 'Séparateur', NULL, 0, '', 0, 1, 1, 1, 1, 0),
- (7, 1, 70, 0, 'Effectif', 0, 'Effectif (à recalculer)', 'Effectif (à recalculer)', NULL, 4, '# ### ###', 1, 0, 1, 1, 0, 1),
- (8, 1, 10, 0, 'Période', 0, 'Période', 'Période', NULL, 4, '# ### ###', 1, 1, 0, 0, 1, 0),
- (8, 1, 20, 0, 'Entreprise', 0, 'Entreprise', 'Entreprise', NULL, 4, '# ### ###', 1, 1, 0, 0, 1, 0),
- (8, 1, 30, 0, 'Ventes', 0, 'Ventes (unités)', 'Ventes (unités)', NULL, 4, '# ### ###', 1, 0, 1, 1, 0, 0),
- (8, 1, 40, 0, 'Prix', 0, 'Prix de vente', 'Prix de vente', NULL, 6, '#.##', 2, 0, 1, 1, 0, 0),
- (8, 1, 50, 0, 'Part_Marché', 0, '% Part de marché', '% Part de marché', NULL, 6, '#.##', 2, 0, 1, 1, 0, 0);
+INSERT INTO Documents_Lignes (Document, Tableau, Ligne, Col, Rubrique, Style, Libellé, Libellé1, Libellé2, Type, Format, CodeAlignement, GraphX, GraphY, GraphZ, GraphT, GraphS, Erreur) VALUES
+ (1, 1, 10, 0, 'Titre', 0, 'Titre', 'Titre', NULL, 1, '', 2, 0, 0, 0, 0, 0, 0),
+ (1, 1, 20, 0, 'Nb Entreprises', 0, 'Nombre d''entreprises', 'Nombre d''entreprises', NULL, 3, '# ### ###', 1, 0, 0, 0, 0, 0, 0),
+ (7, 1, 10, 0, 'Période', 0, 'Période', 'Période', NULL, 4, '# ### ###', 1, 1, 0, 0, 0, 0, 0),
+ (7, 1, 20, 0, 'Entreprise', 0, 'Entreprise', 'Entreprise', NULL, 4, '# ### ###', 1, 1, 0, 0, 0, 1, 0),
+ (7, 1, 30, 0, 'Chiffre_Affaires', 0, 'Chiffre d''affaires', 'Chiffre d''affaires', NULL, 5, '# ### ###', 1, 0, 1, 1, 1, 0, 0),
+ (7, 1, 40, 0, 'Résultat_Net', 0, 'Résultat net', 'Résultat net', NULL, 5, '# ### ###', 1, 0, 1, 1, 0, 0, 0),
+ (7, 1, 50, 0, 'Trésorerie', 0, 'Trésorerie', 'Trésorerie', NULL, 5, '# ### ###', 1, 0, 1, 1, 1, 0, 0),
+ (7, 1, 60, 0, 'X', 0, 'Séparateur', 'Séparateur', NULL, 0, '', 0, 1, 1, 1, 1, 1, 0),
+ (7, 1, 70, 0, 'Effectif', 0, 'Effectif (à recalculer)', 'Effectif (à recalculer)', NULL, 4, '# ### ###', 1, 0, 1, 1, 1, 0, 1),
+ (8, 1, 10, 0, 'Période', 0, 'Période', 'Période', NULL, 4, '# ### ###', 1, 1, 0, 0, 0, 1, 0),
+ (8, 1, 20, 0, 'Entreprise', 0, 'Entreprise', 'Entreprise', NULL, 4, '# ### ###', 1, 1, 0, 0, 0, 1, 0),
+ (8, 1, 30, 0, 'Ventes', 0, 'Ventes (unités)', 'Ventes (unités)', NULL, 4, '# ### ###', 1, 0, 1, 1, 1, 0, 0),
+ (8, 1, 40, 0, 'Prix', 0, 'Prix de vente', 'Prix de vente', NULL, 6, '#.##', 2, 0, 1, 1, 0, 0, 0),
+ (8, 1, 50, 0, 'Part_Marché', 0, '% Part de marché', '% Part de marché', NULL, 6, '#.##', 2, 0, 1, 1, 1, 0, 0);
 
 INSERT INTO Lexique (Code, Designation, Designation1, Designation2) VALUES
  ('ENT', 'Entreprise', 'Entreprise', NULL),
