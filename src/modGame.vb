@@ -2548,8 +2548,8 @@ Module modGame
                             dr.Item("Designation") = Rub1 & " " & Format(I_I, "00")
                             objDS.Tables(0).Rows.Add(dr)
                             DoNotWrite = True
-                        Catch vbQ As Exception
-                            MsgBox(vbQ.Message, TableName)
+                        Catch cp As Exception
+                            MsgBox(cp.Message, TableName)
                             Console.WriteLine(cB.GetInsertCommand.CommandText)
                         End Try
                     End If
@@ -2565,7 +2565,7 @@ Module modGame
                                 dr.Item("Periode") = I_Périodes 'clé de liaison de l'objet
                                 objDS.Tables(0).Rows.Add(dr)
                                 DoNotWrite = True
-                            Catch uhu As Exception
+                            Catch cp As Exception
                                 Console.WriteLine(cB.GetInsertCommand.CommandText)
                             End Try
                         End If
