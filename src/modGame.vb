@@ -128,7 +128,7 @@ Module modGame
         Dim A As Integer 'sert à compter les tables de la base A
         Dim Ind1 As Integer 'compteur
         Dim C As Integer
-        Dim A0 As Integer
+        Dim NbTables As Integer
         Dim sSql As String = ""
         Dim SourceCstring As String = ""
         Dim objDS As DataSet
@@ -150,42 +150,42 @@ Module modGame
         ObjConn.Close()
         ' One slot per schema row, in the same order. Names that do not qualify are blanked so the
         ' second pass can pack the rest.
-        Dim A0List(ObjTable.Rows.Count - 1) As String
+        Dim TableNames(ObjTable.Rows.Count - 1) As String
         Ind1 = 0
         A = 0
-        A0 = 0
+        NbTables = 0
         C = 0
         Try
             For Each DataRowCurrent In ObjTable.Rows
                 objDS = New DataSet
-                A0List(Ind1) = DataRowCurrent("TABLE_NAME").ToString
+                TableNames(Ind1) = DataRowCurrent("TABLE_NAME").ToString
                 ' on ne traite que les tables du jeu
-                If A0List(Ind1).Substring(0, 1) = "~" Then
-                    A0List(Ind1) = ""
+                If TableNames(Ind1).Substring(0, 1) = "~" Then
+                    TableNames(Ind1) = ""
                 Else
-                    sSql = "SELECT * FROM [" & A0List(Ind1) & "] "
+                    sSql = "SELECT * FROM [" & TableNames(Ind1) & "] "
                     AdapterTables = New OleDb.OleDbDataAdapter(sSql, SourceCstring)
                     AdapterTables.Fill(objDS, "Source")
                     ' Only column 0 is checked. Game_Copy_Table relies on the same layout when it
                     ' writes the game number into column 0.
                     If objDS.Tables(0).Columns(0).ColumnName = "Jeu" Then
-                        Display_Status(A0List(Ind1))
-                        A0 = A0 + 1
+                        Display_Status(TableNames(Ind1))
+                        NbTables = NbTables + 1
                     Else
-                        A0List(Ind1) = ""
+                        TableNames(Ind1) = ""
                     End If
                     AdapterTables.Dispose()
                 End If
                 Ind1 = Ind1 + 1
             Next
-            ' A0 is the number of kept names. Example: 12 tables, 5 of them starting with Jeu,
+            ' NbTables is the number of kept names. Example: 12 tables, 5 of them starting with Jeu,
             ' give TableList(0 To 4). With no match, ReDim to -1 gives an empty array.
-            ReDim TableList(A0 - 1)
+            ReDim TableList(NbTables - 1)
             'Renvoyer la liste des tables utiles
-            A = UBound(A0List)
+            A = UBound(TableNames)
             For Ind1 = 0 To A
-                If A0List(Ind1) <> "" Then
-                    TableList(C) = A0List(Ind1)
+                If TableNames(Ind1) <> "" Then
+                    TableList(C) = TableNames(Ind1)
                     C = C + 1
                 End If
             Next Ind1
@@ -536,8 +536,8 @@ Module modGame
     ''' </summary>
     Public Function Generate_Table_Docs() As Boolean
 
-        Dim MyRowIndex2 As Integer
-        Dim MyTableIndex2 As Integer
+        Dim I_Rub As Integer
+        Dim NumDoc As Integer
         Dim rubBl(1) As String 'rubriques constituant les blocs
         Dim txtBl As String
 
@@ -545,7 +545,7 @@ Module modGame
         Dim TypeRub(1) As Integer
 
         Dim I_Doc As Integer
-        Dim numDoc2 As String
+        Dim NomTable As String
         Dim TN_Documents As String
         Dim TN_Documents_Lignes As String
         Dim dt As DataTable
@@ -564,30 +564,30 @@ Module modGame
                 For I_Doc = 0 To dt.Rows.Count - 1
                     If dt.Rows(I_Doc).Item("Automatique") Then
 
-                        numDoc2 = dt.Rows(I_Doc).Item("NomTable")
-                        MyTableIndex2 = dt.Rows(I_Doc).Item("Document")
+                        NomTable = dt.Rows(I_Doc).Item("NomTable")
+                        NumDoc = dt.Rows(I_Doc).Item("Document")
 
-                        clsDB.DB_TableList(Game.BaseName, numDoc2, rubBl, TypeRub)
+                        clsDB.DB_TableList(Game.BaseName, NomTable, rubBl, TypeRub)
 
-                        For MyRowIndex2 = 0 To UBound(rubBl)
+                        For I_Rub = 0 To UBound(rubBl)
                             dr = dsDocs.Tables(1).NewRow
-                            dr("Document") = MyTableIndex2
+                            dr("Document") = NumDoc
                             dr.Item("Tableau") = dt.Rows(I_Doc).Item("Tableau")
                             ' Lines are numbered in steps of 10, so the third column gets 30 and
                             ' lines can be inserted in between.
-                            dr("Ligne") = (MyRowIndex2 + 1) * 10
+                            dr("Ligne") = (I_Rub + 1) * 10
                             dr("Col") = 0
-                            dr("Rubrique") = rubBl(MyRowIndex2)
+                            dr("Rubrique") = rubBl(I_Rub)
                             dr("Style") = 0
-                            txtBl = rubBl(MyRowIndex2)
+                            txtBl = rubBl(I_Rub)
                             ' The label is the column name with spaces: "Total_Net" becomes "Total
                             ' Net".
                             txtBl = Replace(txtBl, "_", " ")
                             dr("Libellé") = txtBl
-                            dr("Type") = TypeRub(MyRowIndex2)
+                            dr("Type") = TypeRub(I_Rub)
                             ' Types 3 to 5 share the grouped format "# ### ###" with alignment
                             ' code 1. Types not listed get an empty format and code 0.
-                            Select Case TypeRub(MyRowIndex2)
+                            Select Case TypeRub(I_Rub)
                                 Case 1
                                     dr("Format") = ""
                                     dr("CodeAlignement") = 2
@@ -615,7 +615,7 @@ Module modGame
                             End Select
                             dsDocs.Tables(1).Rows.Add(dr)
 
-                        Next MyRowIndex2
+                        Next I_Rub
                     End If
                 Next I_Doc
                 dt = Nothing
@@ -1936,10 +1936,10 @@ Module modGame
         A = 0
 
         'Initialiser la base de donnée
-        Dim A0 As String = "Paramètres_Jeux"
+        Dim TableName As String = "Paramètres_Jeux"
         ' This clearing runs before the transaction is opened and on its own connection, so it is
         ' not undone if the copy fails later.
-        Game_Raz_Table(DestinationBase, DestinationGame, A0, 0)
+        Game_Raz_Table(DestinationBase, DestinationGame, TableName, 0)
         'Ouvrir une connection unique pour la copie
         ObjConn1 = New OleDb.OleDbConnection(clsDB.DB_ConnectionString(SourceBase))
         ObjConn1.Open()
@@ -1952,7 +1952,7 @@ Module modGame
         Trans2 = ObjConn2.BeginTransaction
 
         'Copier les paramètres généraux du jeu
-        C = Game_Copy_Table(SourceBase, SourceGame, DestinationBase, DestinationGame, A0)
+        C = Game_Copy_Table(SourceBase, SourceGame, DestinationBase, DestinationGame, TableName)
         If Not C Then A = A + 1
 
         'Copier les autres tables du Player
@@ -1960,9 +1960,9 @@ Module modGame
             ' Errors inside Game_Copy_Table are caught there and only counted in A. This Try
             ' catches errors of the loop itself, such as a GameTableList that was never filled.
             For I_T = 0 To UBound(GameTableList)
-                A0 = GameTableList(I_T)
-                If A0 <> "" And A0 <> "Paramètres_Jeux" Then
-                    C = Game_Copy_Table(SourceBase, SourceGame, DestinationBase, DestinationGame, A0)
+                TableName = GameTableList(I_T)
+                If TableName <> "" And TableName <> "Paramètres_Jeux" Then
+                    C = Game_Copy_Table(SourceBase, SourceGame, DestinationBase, DestinationGame, TableName)
                     If Not C Then A = A + 1
                 End If
             Next I_T
@@ -2171,36 +2171,36 @@ Module modGame
         objTable = objConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
         objConn.Close()
 
-        Dim A0List(objTable.Rows.Count - 1) As String
+        Dim TableNames(objTable.Rows.Count - 1) As String
         B = 0
         Try
             For Each dr In objTable.Rows
                 objDS = New DataSet
-                A0List(B) = dr("TABLE_NAME").ToString
+                TableNames(B) = dr("TABLE_NAME").ToString
                 ' on ne traite que les tables du jeu
-                If A0List(B).Substring(0, 1) = "~" Then
-                    A0List(B) = ""
+                If TableNames(B).Substring(0, 1) = "~" Then
+                    TableNames(B) = ""
                 Else
-                    sTableName = A0List(B)
-                    sSql = "SELECT * FROM [" & A0List(B) & "] "
+                    sTableName = TableNames(B)
+                    sSql = "SELECT * FROM [" & TableNames(B) & "] "
                     objDA = New OleDb.OleDbDataAdapter(sSql, connstring)
                     objDA.Fill(objDS, "Source")
                     If objDS.Tables(0).Columns(0).ColumnName = "Jeu" Then
-                        Display_Status(A0List(B))
+                        Display_Status(TableNames(B))
                     Else
-                        A0List(B) = ""
+                        TableNames(B) = ""
                     End If
                     objDA.Dispose()
                 End If
                 B = B + 1
             Next
             'Effacer les données de la base pour les tables du jeu
-            For B = 0 To UBound(A0List)
-                If A0List(B) <> "" Then
-                    sTableName = A0List(B)
+            For B = 0 To UBound(TableNames)
+                If TableNames(B) <> "" Then
+                    sTableName = TableNames(B)
                     ' Game_Delete holds only the last table's result. The return value comes from
                     ' A.
-                    Game_Delete = Game_Delete_Table(GameToDelete, A0List(B))
+                    Game_Delete = Game_Delete_Table(GameToDelete, TableNames(B))
                     If Game_Delete = False Then A = A + 1
                 End If
             Next B
