@@ -1217,7 +1217,6 @@ Module modGame
         Dim sSql As String
         Dim MaxChapitres As Integer 'nb chapitres par rayon dans la table rayon_chapitres
         Dim Rubrique As String
-        Dim Dim1 As Integer
 
         ProduitX = 0
         SegX = 0
@@ -1228,37 +1227,31 @@ Module modGame
         TableName = "Périodes"
         Display_Status(TableName)
         Rubrique = "Periode"
-        Dim1 = Game.Nb_Périodes
         Game_Init_Params_Table(TableName, Rubrique, False)
 
         TableName = "Conjoncture_Générale"
         Display_Status(TableName)
         Rubrique = "Periode"
-        Dim1 = Game.Nb_Périodes
         Game_Init_Params_Table(TableName, Rubrique, False)
 
         TableName = "Entreprises"
         Display_Status(TableName)
         Rubrique = "Entreprise"
-        Dim1 = Game.Nb_Entreprises
         Game_Init_Params_Table(TableName, Rubrique, False)
 
         TableName = "Rayons"
         Display_Status(TableName)
         Rubrique = "Produit"
-        Dim1 = Game.Nb_Produits
         Game_Init_Params_Table(TableName, Rubrique, False)
 
         TableName = "Clientèle_Segments"
         Display_Status(TableName)
         Rubrique = "Marche"
-        Dim1 = Game.Nb_Marchés
         Game_Init_Params_Table(TableName, Rubrique, False)
 
         TableName = "Rayons_Périodes"
         Display_Status(TableName)
         Rubrique = "Produit"
-        Dim1 = Game.Nb_Produits
         Game_Init_Params_Table(TableName, Rubrique, True)
 
         'Clientèle_Marketing
@@ -1754,11 +1747,9 @@ Module modGame
     ''' </summary>
     Public Function Game_Init_Désignations_Entreprises() As Boolean
         'Travailler à partir de l'amont
-        Dim OrigNom As String
         Dim OrigCode As Integer
         Dim ItemMax As Integer
         Dim I_D As Integer
-        Dim I_T As Integer
         Dim FoundEntreprise() As Boolean 'indique qu'il manque des désignations dans la table Designations
         Dim FoundDesign As Boolean
 
@@ -1793,8 +1784,7 @@ Module modGame
         dt = ds.Tables(0)
         'Vérifier si toutes les désignations sont présentes
         For I_D = 0 To dt.Rows.Count - 1
-            OrigNom = dt.Rows(I_D).Item("Objet")
-            I_T = 6 : ItemMax = Game.Nb_Entreprises
+            ItemMax = Game.Nb_Entreprises
             OrigCode = dt.Rows(I_D).Item("Code")
             ' A code above the count is deleted. Code 0 only marks element 0, which the completion
             ' loop does not look at.
@@ -1836,13 +1826,11 @@ Module modGame
     ''' <summary>
     ''' Same check for Objet 'Periode'. Default names are "Periode 01", "Periode 02" and so on.
     ''' </summary>
-    Public Function Game_Init_Désignations_Périodes(ByVal AnnéDeb As Integer, ByVal MyValMoisDeb As Integer) As Boolean
+    Public Function Game_Init_Désignations_Périodes(ByVal AnnéeDeb As Integer, ByVal MoisDeb As Integer) As Boolean
         'Travailler à partir de l'amont
-        Dim OrigNom As String
         Dim OrigCode As Integer
         Dim ItemMax As Integer
         Dim I_P As Integer
-        Dim I_T As Integer
         Dim FoundPériode() As Boolean 'indique qu'il manque des désignations dans la table Designations
         Dim FoundDesign As Boolean
 
@@ -1877,8 +1865,7 @@ Module modGame
         dt = ds.Tables(0)
         'Vérifier si toutes les désignations sont présentes
         For I_P = 0 To dt.Rows.Count - 1
-            OrigNom = dt.Rows(I_P).Item("Objet")
-            I_T = 6 : ItemMax = Game.Nb_Périodes
+            ItemMax = Game.Nb_Périodes
             OrigCode = dt.Rows(I_P).Item("Code")
             If OrigCode > ItemMax Then
                 dt.Rows(I_P).Delete()
@@ -2294,7 +2281,6 @@ Module modGame
     End Function
     Public Function Game_Init_Params_Table(ByVal TableName As String, ByVal Rubrique As String, ByVal ParPériode As Boolean) _
         As Boolean
-        Dim I_Désignation As String
         Dim Max As Integer
         Dim I_I As Integer
         Dim I_Périodes As Integer
@@ -2373,7 +2359,6 @@ Module modGame
                         dr = objDS.Tables(0).NewRow
                         dr.Item("Jeu") = Game.ID
                         dr.Item(Rubrique) = I_I 'clé de liaison de l'objet
-                        I_Désignation = Rubrique & " " & Format(I_I, "00")
 
                         Select Case Rubrique
                             Case "Periode" : dr("Designation") = objUtils.NoNullstr(Nom_Période(I_I))
@@ -2461,7 +2446,6 @@ Module modGame
         'Endommager les données disponible, puis insérer ligne à ligne. (ou insérer puis ordonneer)
         'D'abord créer les tableaux boléens, puis vérifier les présences
         Dim P_I As Integer
-        Dim Désignation As String
         Dim Max As Integer
         Dim I_I As Integer 'Itération
         Dim J_J As Integer 'Itération
@@ -2544,7 +2528,6 @@ Module modGame
                             dr = objDS.Tables(0).NewRow
                             dr.Item("Jeu") = Game.ID
                             dr.Item(Rub1) = I_I 'clé de liaison de l'objet
-                            Désignation = Rub1 & " " & Format(I_I, "00")
                             dr.Item("Designation") = Rub1 & " " & Format(I_I, "00")
                             objDS.Tables(0).Rows.Add(dr)
                             DoNotWrite = True
