@@ -255,7 +255,7 @@ Module modGame
         Dim TableName As String = "Résultats_BL"
         Dim sPériode As String
         ' Période "5" gives "Periode>0 and Periode<5", which means periods 1 to 4.
-        sPériode = " Periode>0 and Periode<" & Période.ToString
+        sPériode = " Periode>0 and Periode<" & Période
 
         Try
             sSql = "SELECT Entreprise, Période, Performance_Période FROM [" & TableName & "] " & Game.Filtre
