@@ -183,8 +183,7 @@ Public Class frmGraphes
         Dim element As Integer
         Dim sc As New SeriesCollection()
         Dim series As Integer = 0
-        Dim dsT As New DataSet
-        dsT = Set_DataSet()
+        Dim dsData As DataSet = Set_DataSet()
         Try
             Dim SerieMax As Integer
             If Me.cmbS.Items.Count > 0 Then     ' RS
@@ -192,14 +191,14 @@ Public Class frmGraphes
                 ' only because Set_DataSet orders by the grouping column first. On an empty
                 ' result, or when the query failed and there is no table, this lookup throws; the
                 ' catch shows the message and an empty collection is returned.
-                SerieMax = dsT.Tables(0).Rows(dsT.Tables(0).Rows.Count - 1).Item("RS")
+                SerieMax = dsData.Tables(0).Rows(dsData.Tables(0).Rows.Count - 1).Item("RS")
             Else
                 SerieMax = 1
             End If
             ' Index 0 is never filled; series use indexes 1 to SerieMax.
             Dim SeriesArray(SerieMax) As Series
-            Debug.Print(dsT.Tables(0).Rows.Count)
-            With dsT.Tables(0)
+            Debug.Print(dsData.Tables(0).Rows.Count)
+            With dsData.Tables(0)
                 For series = 1 To SerieMax
                     Dim s As New Series()
                     s.Name = Set_Label(Me.SRub, series)
@@ -208,7 +207,7 @@ Public Class frmGraphes
 
                     ' Every row is scanned once per series and kept only when its RS equals the
                     ' series number. The cost is series × rows.
-                    For element = 0 To dsT.Tables(0).Rows.Count - 1
+                    For element = 0 To dsData.Tables(0).Rows.Count - 1
                         If SerieMax = 1 Then
                             nn = 1
                         Else    '  RS
@@ -219,7 +218,7 @@ Public Class frmGraphes
                             ' column. The elements are then numbered 1, 2, 3 and so on.
                             j = j + 1
                             Dim e As New Element()
-                            If chart1.Type = ChartType.Bubble Then
+                            If Chart1.Type = ChartType.Bubble Then
                                 ' Bubble charts plot Z along the horizontal axis and Y up, and
                                 ' size the bubble by T only when a size column is chosen.
                                 e.XValue = .Rows(element).Item("RZ")
@@ -229,11 +228,11 @@ Public Class frmGraphes
                                 End If
                             Else
                                 If Me.CmbX.Items.Count > 0 Then ' RX
-                                    e.XValue = dsT.Tables(0).Rows(element).Item("RX")
+                                    e.XValue = dsData.Tables(0).Rows(element).Item("RX")
                                 Else
                                     e.XValue = j
                                 End If
-                                e.YValue = dsT.Tables(0).Rows(element).Item("RY")           ' RY
+                                e.YValue = dsData.Tables(0).Rows(element).Item("RY")           ' RY
                                 ' The label comes from the X value as an integer. For example, X =
                                 ' 3 on a Produit column gives "3-03 " followed by the product
                                 ' name.
@@ -266,7 +265,6 @@ Public Class frmGraphes
     Public Function LinkMyData() As SeriesCollection
         Dim sc As New SeriesCollection()
         Dim series As Integer = 0
-        Dim dsT As New DataSet
         Dim sSQL As String
 
         ' Get The current Rubrique names
@@ -356,7 +354,6 @@ Public Class frmGraphes
         Dim SQL1 As String = ""
         Dim SQL As String
         Dim Where As String
-        Dim ErrMessage As String
 
         SQL = ""
         If Me.CmbX.SelectedIndex > -1 Then
@@ -439,8 +436,7 @@ Public Class frmGraphes
                     End If
                     ' Uses the two-digit prefix added in Graphes_Load. For "07 " followed by a
                     ' name, this gives Produit=07.
-                    ErrMessage = " Produit=" & Strings.Left(Me.cmbProduit.Text, 2)
-                    Where &= ErrMessage
+                    Where &= " Produit=" & Strings.Left(Me.cmbProduit.Text, 2)
                 End If
                 If Me.cmbMarché.Visible Then
                     If Where = "" Then
@@ -448,8 +444,7 @@ Public Class frmGraphes
                     Else
                         Where &= " AND "
                     End If
-                    ErrMessage = " Marche=" & Strings.Left(Me.cmbMarché.Text, 2)
-                    Where &= ErrMessage
+                    Where &= " Marche=" & Strings.Left(Me.cmbMarché.Text, 2)
                 End If
                 SQL1 &= Where
                 Debug.Print(SQL1)
@@ -477,68 +472,68 @@ Public Class frmGraphes
     ''' indexes 0 to 20, so smax must not exceed 21, and SC must hold at least smax series.
     ''' </summary>
     Private Function Set_Colors(ByVal SC As SeriesCollection, ByVal smax As Integer) As Boolean
-        Dim can(21) As Color
-        Dim mt(21) As Double
+        Dim colors(21) As Color
+        Dim markers(21) As Double
 
-        can(0) = System.Drawing.Color.Blue
-        can(1) = System.Drawing.Color.Red
-        can(2) = System.Drawing.Color.Green
-        can(3) = System.Drawing.Color.Indigo
-        can(4) = System.Drawing.Color.Black
-        can(5) = System.Drawing.Color.Olive
+        colors(0) = System.Drawing.Color.Blue
+        colors(1) = System.Drawing.Color.Red
+        colors(2) = System.Drawing.Color.Green
+        colors(3) = System.Drawing.Color.Indigo
+        colors(4) = System.Drawing.Color.Black
+        colors(5) = System.Drawing.Color.Olive
 
-        can(6) = System.Drawing.Color.FromArgb(255, 99, 49)
-        can(7) = System.Drawing.Color.FromArgb(0, 156, 255)
-        can(8) = System.Drawing.Color.FromArgb(49, 255, 49)
-        can(9) = System.Drawing.Color.FromArgb(255, 255, 0)
+        colors(6) = System.Drawing.Color.FromArgb(255, 99, 49)
+        colors(7) = System.Drawing.Color.FromArgb(0, 156, 255)
+        colors(8) = System.Drawing.Color.FromArgb(49, 255, 49)
+        colors(9) = System.Drawing.Color.FromArgb(255, 255, 0)
 
-        can(10) = System.Drawing.Color.FromArgb(255, 99, 49)
-        can(11) = System.Drawing.Color.FromArgb(0, 156, 255)
-        can(12) = System.Drawing.Color.FromArgb(49, 255, 49)
-        can(13) = System.Drawing.Color.FromArgb(255, 255, 0)
+        colors(10) = System.Drawing.Color.FromArgb(255, 99, 49)
+        colors(11) = System.Drawing.Color.FromArgb(0, 156, 255)
+        colors(12) = System.Drawing.Color.FromArgb(49, 255, 49)
+        colors(13) = System.Drawing.Color.FromArgb(255, 255, 0)
 
-        can(14) = System.Drawing.Color.FromArgb(255, 99, 49)
-        can(15) = System.Drawing.Color.FromArgb(0, 156, 255)
+        colors(14) = System.Drawing.Color.FromArgb(255, 99, 49)
+        colors(15) = System.Drawing.Color.FromArgb(0, 156, 255)
 
-        can(16) = System.Drawing.Color.FromArgb(255, 99, 49)
-        can(17) = System.Drawing.Color.FromArgb(0, 156, 255)
-        can(18) = System.Drawing.Color.FromArgb(49, 255, 49)
-        can(19) = System.Drawing.Color.FromArgb(255, 255, 0)
+        colors(16) = System.Drawing.Color.FromArgb(255, 99, 49)
+        colors(17) = System.Drawing.Color.FromArgb(0, 156, 255)
+        colors(18) = System.Drawing.Color.FromArgb(49, 255, 49)
+        colors(19) = System.Drawing.Color.FromArgb(255, 255, 0)
 
-        can(20) = System.Drawing.Color.FromArgb(255, 99, 49)
+        colors(20) = System.Drawing.Color.FromArgb(255, 99, 49)
 
-        mt(0) = 0
-        mt(1) = 1
-        mt(2) = 2
-        mt(3) = 3
-        mt(4) = 4
-        mt(5) = 5
-        mt(6) = 6
-        mt(7) = 7
-        mt(8) = 8
-        mt(9) = 9
-        mt(10) = 10
-        mt(11) = 11
-        mt(12) = 12
-        mt(13) = 13
+        markers(0) = 0
+        markers(1) = 1
+        markers(2) = 2
+        markers(3) = 3
+        markers(4) = 4
+        markers(5) = 5
+        markers(6) = 6
+        markers(7) = 7
+        markers(8) = 8
+        markers(9) = 9
+        markers(10) = 10
+        markers(11) = 11
+        markers(12) = 12
+        markers(13) = 13
 
         ' From index 14 on, the marker types start again at 4.
-        mt(14) = 4
-        mt(15) = 5
-        mt(16) = 6
-        mt(17) = 7
-        mt(18) = 8
-        mt(19) = 9
-        mt(20) = 10
+        markers(14) = 4
+        markers(15) = 5
+        markers(16) = 6
+        markers(17) = 7
+        markers(18) = 8
+        markers(19) = 9
+        markers(20) = 10
         Dim i As Integer
         For i = 0 To smax - 1
-            SC(i).DefaultElement.Color = can(i)
-            SC(i).DefaultElement.Marker.Type = mt(i)
+            SC(i).DefaultElement.Color = colors(i)
+            SC(i).DefaultElement.Marker.Type = markers(i)
             Debug.Print(SC(i).DefaultElement.Marker.Size)
             SC(i).DefaultElement.Marker.Size = 18
             ' The legend marker is set the same as the element marker, so the legend shows what
             ' the plot shows.
-            SC(i).LegendEntry.Marker.Type = mt(i)
+            SC(i).LegendEntry.Marker.Type = markers(i)
         Next i
 
     End Function
@@ -564,26 +559,26 @@ Public Class frmGraphes
 
         Select Case Me.cmbType.Text
             Case "Bar"
-                Me.chart1.Type = ChartType.Combo
-                Me.chart1.DefaultSeries.Type = SeriesType.Bar
+                Me.Chart1.Type = ChartType.Combo
+                Me.Chart1.DefaultSeries.Type = SeriesType.Bar
             Case "Bubble"
-                Me.chart1.Type = ChartType.Bubble
+                Me.Chart1.Type = ChartType.Bubble
             Case "Donut"
-                Me.chart1.Type = ChartType.Donut
+                Me.Chart1.Type = ChartType.Donut
             Case "Line"
-                Me.chart1.Type = ChartType.Combo
-                Me.chart1.DefaultSeries.Type = SeriesType.Line
-                Me.chart1.DefaultSeries.Line.Width = 5
+                Me.Chart1.Type = ChartType.Combo
+                Me.Chart1.DefaultSeries.Type = SeriesType.Line
+                Me.Chart1.DefaultSeries.Line.Width = 5
             Case "Combo"
-                Me.chart1.Type = ChartType.Combo
-                Me.chart1.DefaultSeries.Type = SeriesType.Spline
+                Me.Chart1.Type = ChartType.Combo
+                Me.Chart1.DefaultSeries.Type = SeriesType.Spline
             Case "Pie"
-                Me.chart1.Type = ChartType.Pie
+                Me.Chart1.Type = ChartType.Pie
             Case "Radar"
-                Me.chart1.Type = ChartType.Radar
+                Me.Chart1.Type = ChartType.Radar
             Case "Spline"
-                Me.chart1.Type = ChartType.Combo
-                Me.chart1.DefaultSeries.Type = SeriesType.Spline
+                Me.Chart1.Type = ChartType.Combo
+                Me.Chart1.DefaultSeries.Type = SeriesType.Spline
         End Select
         ' Pie, donut and bubble charts show only the selected period. The other types show every
         ' period up to it.
@@ -666,10 +661,10 @@ Public Class frmGraphes
         Dim r As Integer = 0
 
         If (Me.cmbDocument.Enabled = False) Then
-            GoTo cwr
+            GoTo DrawChart
         End If
         If (Me.cmbDocument.SelectedIndex = -1) Then
-            GoTo cwr
+            GoTo DrawChart
         End If
         ' Get doc and tab number and search the record associated with the combo item
 
@@ -699,8 +694,8 @@ Public Class frmGraphes
 
             If .Item("GraphType") <> "" Then
                 ' Disabled while the type is forced, so its handler does not run; CreateChart at
-                ' cwr applies the new type. If the stored type is not in the list, FindStringExact
-                ' gives -1 and the selection is cleared.
+                ' DrawChart applies the new type. If the stored type is not in the list,
+                ' FindStringExact gives -1 and the selection is cleared.
                 Me.cmbType.Enabled = False
                 i = cmbType.FindStringExact(.Item("GraphType"))
                 Me.cmbType.SelectedIndex = i
@@ -794,7 +789,7 @@ Public Class frmGraphes
             End If
         End With
 ' Every path ends here, so the chart is rebuilt even when no document is selected.
-cwr:
+DrawChart:
         Call CreateChart()
         Exit Sub
 
@@ -832,21 +827,18 @@ cwr:
         Call CreateChart()
     End Sub
     Private Sub BtnPPT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPPT.Click
-        Dim size As System.Drawing.Size
-        size.Width = 800
-        size.Height = 600
         Dim bm As Bitmap = Me.Chart1.GetChartBitmap()
 
         Debug.Print(Chart1.TempDirectory)
         Try
-            chart1.FileManager.ImageFormat = dotnetCHARTING.WinForms.ImageFormat.Jpg
-            Dim imgLocation As String = chart1.FileManager.SaveImage()
+            Chart1.FileManager.ImageFormat = dotnetCHARTING.WinForms.ImageFormat.Jpg
+            Dim imgLocation As String = Chart1.FileManager.SaveImage()
             ' The chart goes to the clipboard for PPT_AddSlide to paste, under its type's name,
             ' which Mono's clipboard carries as well.
             Clipboard.SetData(GetType(Bitmap).FullName, bm)
             System.Windows.Forms.Application.DoEvents()
 
-            PPT_AddSlide(chart1.Title)
+            PPT_AddSlide(Chart1.Title)
 
         Catch ex As Exception
             ' Any failure saving the image or adding the slide is shown in a message box, and the
@@ -871,11 +863,11 @@ cwr:
         Call CreateChart()
    End Sub
 
-    Private Sub Label1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabMarché.Click
+    Private Sub LabMarché_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabMarché.Click
 
     End Sub
 
-    Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabProduit.Click
+    Private Sub LabProduit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabProduit.Click
 
     End Sub
 
