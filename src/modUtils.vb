@@ -7,7 +7,7 @@ Module modUtils
         If Y = 0 Then
             Return 0
         Else
-            Return CType(X / Y, Single)
+            Return X / Y
         End If
     End Function
     ''' <summary>
@@ -120,7 +120,7 @@ Module modUtils
     End Function
     ' FONCTION QUI COMPTE LE NOMBRE DE MDICHILD OUVERTS
     Public Function Count_MDIChilds() As Integer
-        Dim Fmt_name As String
+        Dim Formname As String
         Dim i As Integer
         Dim n As Integer
         Dim Nb As Integer
@@ -129,10 +129,10 @@ Module modUtils
         n = Application.OpenForms.Count
         For i = 1 To n
             Try
-                Fmt_name = Application.OpenForms(i).Name
+                Formname = Application.OpenForms(i).Name
                 ' With And, both sides are evaluated, so a form whose ParentForm is Nothing
                 ' throws. The empty Catch then skips that form.
-                If Fmt_name <> "frmMain" And _
+                If Formname <> "frmMain" And _
                     Application.OpenForms(i).ParentForm.Name = "frmMain" Then
                     Nb = Nb + 1
                 End If
@@ -143,7 +143,7 @@ Module modUtils
     End Function
     ' FERMER TOUTES LES FENETRES SAUF L'ECRAN PRINCIPAL
     Public Function Close_All_Windows() As Boolean
-        Dim Fmt_name As String
+        Dim Formname As String
         Dim i As Integer
         Dim n As Integer
 
@@ -151,10 +151,10 @@ Module modUtils
         ' Backwards, since each Close takes the form out of OpenForms and shifts the later ones.
         For i = n - 1 To 0 Step -1
             Try
-                Fmt_name = Application.OpenForms(i).Name
+                Formname = Application.OpenForms(i).Name
                 ' The main form is kept open. The empty Catch ignores an error on one form so the
                 ' remaining forms are still tried.
-                If Fmt_name <> "frmMain" Then
+                If Formname <> "frmMain" Then
                     Application.OpenForms.Item(i).Close()
                 End If
             Catch
@@ -165,7 +165,7 @@ Module modUtils
 
     ' REOUVRIR ECRANS LIES A UN PROJET
     Public Function ReOPen_All_Windows() As Boolean
-        Dim Fmt_name As String
+        Dim Formname As String
         Dim frm As Form
         Dim i As Integer
         Dim n As Integer
@@ -173,9 +173,9 @@ Module modUtils
         n = Application.OpenForms.Count
         For i = 1 To n
             Try
-                Fmt_name = Application.OpenForms(i).Name
-                If Fmt_name <> "frmMain" Then
-                    Select Case Fmt_name
+                Formname = Application.OpenForms(i).Name
+                If Formname <> "frmMain" Then
+                    Select Case Formname
                         Case "frmGraphes"
                             ' The reference is taken before Close so the same instance can be
                             ' passed to Montrer.
