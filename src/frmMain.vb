@@ -1,6 +1,6 @@
 ''' <summary>
-''' The main window: the MDI parent of the screens, the menu through which every job starts, and
-''' the status bar that Display_Status writes to. Each job is a public method, so that the menu
+''' The main window: the MDI parent of the screens, the menu through which every command starts, and
+''' the status bar that Display_Status writes to. Each command is a public method, so that the menu
 ''' only asks for the input.
 ''' </summary>
 Public Class frmMain
