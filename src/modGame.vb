@@ -2134,7 +2134,6 @@ Module modGame
     Public Function Game_Delete(ByVal GameToDelete As Integer) As Boolean
         Dim A As Integer
         Dim B As Integer
-        Dim sTableName As String
 
         Dim objDA As OleDb.OleDbDataAdapter
         Dim objDS As DataSet
@@ -2146,8 +2145,6 @@ Module modGame
 
         Game_Delete = True
         A = 0
-
-        sTableName = ""
 
         'ouvrir connection
         objConn = New OleDb.OleDbConnection
@@ -2168,7 +2165,6 @@ Module modGame
                 If TableNames(B).Substring(0, 1) = "~" Then
                     TableNames(B) = ""
                 Else
-                    sTableName = TableNames(B)
                     sSql = "SELECT * FROM [" & TableNames(B) & "] "
                     objDA = New OleDb.OleDbDataAdapter(sSql, connstring)
                     objDA.Fill(objDS, "Source")
@@ -2184,7 +2180,6 @@ Module modGame
             'Effacer les données de la base pour les tables du jeu
             For B = 0 To UBound(TableNames)
                 If TableNames(B) <> "" Then
-                    sTableName = TableNames(B)
                     ' Game_Delete holds only the last table's result. The return value comes from
                     ' A.
                     Game_Delete = Game_Delete_Table(GameToDelete, TableNames(B))
@@ -2204,7 +2199,6 @@ Module modGame
     ''' </summary>
     Public Function Game_Delete_Table(ByVal GameToDelete As Integer, ByVal TableName As String) As Boolean
         Dim I As Integer
-        Dim B As Integer
 
         Dim ObjDA As OleDb.OleDbDataAdapter
         Dim objCB As OleDb.OleDbCommandBuilder
@@ -2227,7 +2221,6 @@ Module modGame
             objCB.QuotePrefix = "["
             objCB.QuoteSuffix = "]"
             ObjDA.Fill(dsGame)
-            B = dsGame.Tables(0).Rows.Count
             ' Rows come from Fill, so Delete only marks them and the forward loop stays in range.
             For I = 0 To dsGame.Tables(0).Rows.Count - 1
                 dsGame.Tables(0).Rows(I).Delete()
@@ -2782,15 +2775,12 @@ Module modGame
         ' dans la base, t=0 ne fait rien, sinon on efface les données de la période t
         Dim I_R As Integer
         Dim I_C As Integer
-        Dim B As Integer
 
         Dim ObjConn As String
         Dim sSql As String
         Dim objDA As OleDb.OleDbDataAdapter
         Dim objCB As OleDb.OleDbCommandBuilder
         Dim objdS As DataSet
-
-        B = 0
 
         ObjConn = clsDB.DB_ConnectionString(Game.BaseName)
         Display_Status(TableName)
