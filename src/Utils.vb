@@ -13,20 +13,20 @@ Public Class ClsUtils
         End If
     End Function
     Public Function Clean_FileName(ByVal FileName As String) As String
-        Dim Temp(), installation() As String
-        Dim i, debut, clean, nb As Integer
+        Dim Temp(), Cleaned() As String
+        Dim i, clean As Integer
         Temp = Split(FileName.Replace("\", IO.Path.DirectorySeparatorChar), IO.Path.DirectorySeparatorChar)
-        installation = Split(FileName.Replace("\", IO.Path.DirectorySeparatorChar), IO.Path.DirectorySeparatorChar)
+        Cleaned = Split(FileName.Replace("\", IO.Path.DirectorySeparatorChar), IO.Path.DirectorySeparatorChar)
         clean = 0
         For i = 0 To UBound(Temp)
             Debug.Print(Temp(i))
             ' A ".." steps the write position back one, so the next segment overwrites the folder
             ' it cancels. One with no folder before it to cancel is kept.
-            If Temp(i) = ".." AndAlso clean > 0 AndAlso installation(clean - 1) <> ".." Then
+            If Temp(i) = ".." AndAlso clean > 0 AndAlso Cleaned(clean - 1) <> ".." Then
                 clean = clean - 1
             Else
-                installation(clean) = Temp(i)
-                Debug.Print(installation(clean))
+                Cleaned(clean) = Temp(i)
+                Debug.Print(Cleaned(clean))
                 clean = clean + 1
             End If
         Next i
@@ -35,7 +35,7 @@ Public Class ClsUtils
         ' path with a trailing separator ("\" on Windows, "/" under Mono on Linux).
         Dim a(clean) As String
         For i = 0 To clean - 1
-            a(i) = installation(i)
+            a(i) = Cleaned(i)
             Debug.Print(a(i))
         Next
 
@@ -138,7 +138,6 @@ Public Class ClsUtils
     End Function
     Public Function Close_All_Windows() As Boolean
         ' This function close all the opened windows except the main MDI frame
-        Dim frm As Form
         Dim i As Integer
         Dim Formname As String
 
