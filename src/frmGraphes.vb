@@ -14,8 +14,8 @@ Imports System.Data
 ''' </summary>
 Public Class frmGraphes
     Private clsCommon As New clsMDA
-    Dim TableName1 As String = "Documents"
-    Dim TableName2 As String = "Documents_Lignes"
+    Dim TN_Documents As String = "Documents"
+    Dim TN_Documents_Lignes As String = "Documents_Lignes"
     ''' <summary>
     ''' Source table of the current document, taken from the NomTable column of its Documents row.
     ''' </summary>
@@ -672,16 +672,16 @@ Public Class frmGraphes
         ' The document number is the first two characters of the item text, and the table number
         ' is the fourth character. For text starting "05-3", Docs = 5 and Tabs = 3.
         Tabs = Mid(Me.cmbDocument.Text, 4, 1)
-        For i = 0 To dsCommon.Tables(TableName1).Rows.Count - 1
-            If Docs = dsCommon.Tables(TableName1).Rows(i).Item("Document") Then
-                If Tabs = dsCommon.Tables(TableName1).Rows(i).Item("Tableau") Then
+        For i = 0 To dsCommon.Tables(TN_Documents).Rows.Count - 1
+            If Docs = dsCommon.Tables(TN_Documents).Rows(i).Item("Document") Then
+                If Tabs = dsCommon.Tables(TN_Documents).Rows(i).Item("Tableau") Then
                     ' If no Documents row matches, r stays 0, so the first row is used.
                     r = i
                     Exit For
                 End If
             End If
         Next
-        With dsCommon.Tables(TableName1).Rows(r)
+        With dsCommon.Tables(TN_Documents).Rows(r)
 
             ' Rows with an empty Rubrique, with 'X', or with an error flag never reach the axis
             ' lists.
@@ -719,8 +719,8 @@ Public Class frmGraphes
             dsX.Clear()
             sSQL = Where & " AND GraphX=True"
             sSQL &= "  AND Erreur=0"
-            If clsCommon.Read_CommonTable(TableName2, sSQL, "Document, Tableau, Ligne, Erreur", dsX) Then
-                Me.CmbX.DataSource = dsX.Tables(TableName2)
+            If clsCommon.Read_CommonTable(TN_Documents_Lignes, sSQL, "Document, Tableau, Ligne, Erreur", dsX) Then
+                Me.CmbX.DataSource = dsX.Tables(TN_Documents_Lignes)
                 Me.CmbX.DisplayMember = "Libellé"
                 Me.CmbX.ValueMember = "Ligne"
             End If
@@ -733,8 +733,8 @@ Public Class frmGraphes
             Me.CmbY.Enabled = False
             dsY.Clear()
             sSQL = Where & " AND GraphY=True"
-            If clsCommon.Read_CommonTable(TableName2, sSQL, "Document, Tableau, Ligne", dsY) Then
-                Me.CmbY.DataSource = dsY.Tables(TableName2)
+            If clsCommon.Read_CommonTable(TN_Documents_Lignes, sSQL, "Document, Tableau, Ligne", dsY) Then
+                Me.CmbY.DataSource = dsY.Tables(TN_Documents_Lignes)
                 Me.CmbY.DisplayMember = "Libellé"
                 Me.CmbY.ValueMember = "Ligne"
             End If
@@ -747,8 +747,8 @@ Public Class frmGraphes
             Me.CmbZ.Enabled = False
             dsZ.Clear()
             sSQL = Where & " AND GraphZ=True"
-            If clsCommon.Read_CommonTable(TableName2, sSQL, "Document, Tableau, Ligne", dsZ) Then
-                Me.CmbZ.DataSource = dsZ.Tables(TableName2)
+            If clsCommon.Read_CommonTable(TN_Documents_Lignes, sSQL, "Document, Tableau, Ligne", dsZ) Then
+                Me.CmbZ.DataSource = dsZ.Tables(TN_Documents_Lignes)
                 Me.CmbZ.DisplayMember = "Libellé"
                 Me.CmbZ.ValueMember = "Ligne"
             End If
@@ -761,8 +761,8 @@ Public Class frmGraphes
             Me.CmbT.Enabled = False
             dsT.Clear()
             sSQL = Where & " AND GraphT=True"
-            If clsCommon.Read_CommonTable(TableName2, sSQL, "Document, Tableau, Ligne", dsT) Then
-                Me.CmbT.DataSource = dsT.Tables(TableName2)
+            If clsCommon.Read_CommonTable(TN_Documents_Lignes, sSQL, "Document, Tableau, Ligne", dsT) Then
+                Me.CmbT.DataSource = dsT.Tables(TN_Documents_Lignes)
                 Me.CmbT.DisplayMember = "Libellé"
                 Me.CmbT.ValueMember = "Ligne"
             End If
@@ -778,8 +778,8 @@ Public Class frmGraphes
             sSQL &= " AND Tableau=" & .Item("Tableau").ToString
             sSQL &= " AND Rubrique<>''  AND Rubrique<>'X'"
             sSQL &= " AND GraphS=True"
-            If clsCommon.Read_CommonTable(TableName2, sSQL, "Document, Tableau, Ligne", dsS) Then
-                Me.cmbS.DataSource = dsS.Tables(TableName2)
+            If clsCommon.Read_CommonTable(TN_Documents_Lignes, sSQL, "Document, Tableau, Ligne", dsS) Then
+                Me.cmbS.DataSource = dsS.Tables(TN_Documents_Lignes)
                 Me.cmbS.DisplayMember = "Libellé"
                 Me.cmbS.ValueMember = "Ligne"
             End If
