@@ -784,10 +784,9 @@ Module modGame
                     Cmb.SelectedIndex = 0
 
                 Case "Rubrique"
-                    Dim val_Groupe As Integer = Groupe
                     ' With Groupe 0 or less the list stays empty.
-                    If val_Groupe > 0 Then
-                        rows = dsCommon.Tables("Documents_Lignes").Select("Document = " & val_Groupe.ToString)
+                    If Groupe > 0 Then
+                        rows = dsCommon.Tables("Documents_Lignes").Select("Document = " & Groupe.ToString)
                         For I = 0 To UBound(rows)
                             Cmb.Items.Add(Format(rows(I).Item("Ligne"), "00") + " " + rows(I).Item("Libellé"))
                         Next
@@ -827,7 +826,6 @@ Module modGame
     Public Function Set_ListBox(ByVal Clef As String, ByVal Filtre As Integer, ByVal Liste As Windows.Forms.ListBox, Optional ByVal Groupe As Integer = 0) As Boolean
         Dim I As Integer
         Dim rows() As DataRow
-        Dim val_Groupe As Integer
 
 
         Liste.Items.Clear()
@@ -877,9 +875,8 @@ Module modGame
                 Liste.SelectedIndex = -1
 
             Case "Rubrique"
-                val_Groupe = Groupe
-                If val_Groupe > 0 Then
-                    rows = dsCommon.Tables("Documents_Lignes").Select("Document = " & val_Groupe.ToString)
+                If Groupe > 0 Then
+                    rows = dsCommon.Tables("Documents_Lignes").Select("Document = " & Groupe.ToString)
                     For I = 0 To UBound(rows)
                         Liste.Items.Add(Format(rows(I).Item("Ligne"), "00") + " " + rows(I).Item("Libellé"))
                     Next
